@@ -42,7 +42,7 @@ Public Class FormPlotInputA
         m_dblMinValue = 1.0E+99
         m_dblMaxValue = -1.0E+99
         ' Low 10, high 50 gives a Y range of 8 to 60.
-        FormMain.m_frmMain.m_frmPlotA.PlotInputA.YAxes(0).ScaleDisplay.ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotInputALowLimit.Value.AsDouble * 0.8, FormMain.m_frmMain.EditDoublePlotInputAHighLimit.Value.AsDouble * 1.2)
+        FormMain.m_frmMain.m_frmPlotA.PlotInputA.YAxes(0).ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotInputALowLimit.Value.AsDouble * 0.8, FormMain.m_frmMain.EditDoublePlotInputAHighLimit.Value.AsDouble * 1.2)
     End Sub
 
 End Class

@@ -1,0 +1,48 @@
+Public Class FormPlotInputB
+
+    Private m_dblMinValue As Double
+    Private m_dblMaxValue As Double
+
+    Private Sub FormPlotInputB_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closed
+        FormMain.m_frmMain.chkPlotInputB.Checked = False
+    End Sub
+
+    Public Sub UpdatePlotInputB(ByVal dblInputValue As Double, ByVal blnAlarmState As Boolean)
+        Try
+            ' Both limits are inclusive, so a value equal to either one turns the trace red.
+            If (dblInputValue <= FormMain.m_frmMain.EditDoublePlotInputBLowLimit.Value.AsDouble) Or (dblInputValue >= FormMain.m_frmMain.EditDoublePlotInputBHighLimit.Value.AsDouble) Then
+                FormMain.m_frmMain.m_frmPlotB.PlotInputB.Channels(0).Color = System.Drawing.Color.Red
+            Else
+                FormMain.m_frmMain.m_frmPlotB.PlotInputB.Channels(0).Color = System.Drawing.Color.Lime
+            End If
+            FormMain.m_frmMain.m_frmPlotB.PlotInputB.Channels(0).AddXY(DateTime.Now, dblInputValue)
+            ' Limits are read again on every sample, so edits to them show as steps in the limit
+            ' lines.
+            FormMain.m_frmMain.m_frmPlotB.PlotInputB.Channels(1).AddXY(DateTime.Now, FormMain.m_frmMain.EditDoublePlotInputBLowLimit.Value.AsDouble)
+            FormMain.m_frmMain.m_frmPlotB.PlotInputB.Channels(2).AddXY(DateTime.Now, FormMain.m_frmMain.EditDoublePlotInputBHighLimit.Value.AsDouble)
+            If dblInputValue < m_dblMinValue Then
+                m_dblMinValue = dblInputValue
+            End If
+            If dblInputValue > m_dblMaxValue Then
+                m_dblMaxValue = dblInputValue
+            End If
+            Dim dblDelta As Double = m_dblMaxValue - m_dblMinValue
+            ' With one sample, or only equal values, the span is zero and the display keeps its
+            ' previous value.
+            If dblDelta > 0 Then
+                FormMain.m_frmMain.DisplayDoublePlotInputBSpan.Value.AsDouble = dblDelta
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Update Plot Input B")
+        End Try
+    End Sub
+
+    Private Sub FormPlotInputB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Start min high and max low so the first value replaces both.
+        m_dblMinValue = 1.0E+99
+        m_dblMaxValue = -1.0E+99
+        ' Low 10, high 50 gives a Y range of 8 to 60.
+        FormMain.m_frmMain.m_frmPlotB.PlotInputB.YAxes(0).ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotInputBLowLimit.Value.AsDouble * 0.8, FormMain.m_frmMain.EditDoublePlotInputBHighLimit.Value.AsDouble * 1.2)
+    End Sub
+
+End Class
