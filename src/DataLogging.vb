@@ -29,9 +29,9 @@ Module DataLogging
             ' The name has one-second resolution, so a second start within the same second
             ' overwrites that file.
             strFilename &= Now.ToString
-            'Keep the first three characters out of the character replacement
-            strFilenameDOW = strFilename.Substring(0, 3)
-            strFilenameDT = strFilename.Substring(3)
+            'Keep the folder out of the character replacement, as a Mono folder path holds "/"
+            strFilenameDOW = strFilename.Substring(0, FormMain.m_strLogFiles.Length)
+            strFilenameDT = strFilename.Substring(FormMain.m_strLogFiles.Length)
             strFilenameDT = Replace(strFilenameDT, "/", "-")
             strFilenameDT = Replace(strFilenameDT, ":", "-")
             strFilenameDT &= ".csv"

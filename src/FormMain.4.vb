@@ -426,24 +426,24 @@ Partial Public Class FormMain
 
 
     ''' <summary>
-    ''' Only the four uncalibrated points have result labels. Calibrated types are ignored here.
+    ''' Only the four calibrated points have result labels. Uncalibrated types are ignored here.
     ''' </summary>
     Public Sub SetAnalogOutputCalResultDelegate(ByVal enmCalType As ANALOG_OUTPUT_CAL_TYPE, ByRef strText As String)
 
         Select Case (enmCalType)
-            Case ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MAX
+            Case ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX
                 lblPosMaxResult.Text = strText
                 lblPosMaxResult.Visible = True
 
-            Case ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MIN
+            Case ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN
                 lblPosMinResult.Text = strText
                 lblPosMinResult.Visible = True
 
-            Case ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MAX
+            Case ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX
                 lblNegMaxResult.Text = strText
                 lblNegMaxResult.Visible = True
 
-            Case ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MIN
+            Case ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN
                 lblNegMinResult.Text = strText
                 lblNegMinResult.Visible = True
 
@@ -670,7 +670,8 @@ Partial Public Class FormMain
                     ' an exponent of 10 or more in absolute value and are rejected.
                     dblExponent = Math.Floor(System.Math.Log10(System.Math.Abs(e.ValueNew)))
 
-                    If (Math.Abs(dblExponent) > 9) Then
+                    ' Log10(0) is negative infinity, so zero is excluded first.
+                    If (e.ValueNew <> 0) AndAlso (Math.Abs(dblExponent) > 9) Then
                         MsgBox("Exponent must be less than 10", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Value Error")
                         e.Cancel = True
                         EditDoubleDigOutputSetpoint1.Focus()

@@ -184,7 +184,7 @@ Partial Public Class FormMain
             m_blnSetpointChanged = True
         End If
     End Sub
-    Private Sub EditDoubleDigOutputDelayTime_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditDoubleDigOutputTurnOnDelayTime.Validated
+    Private Sub EditDoubleDigOutputDelayTime_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditDoubleDigOutputTurnOnDelayTime.Validated, EditDoubleDigOutputTurnOffDelayTime.Validated
         If m_blnIgnoreChanges = False Then
             m_blnSetpointChanged = True
         End If
@@ -562,10 +562,10 @@ Partial Public Class FormMain
             End If
         End If
 
-        ' With bytDirection nonzero, the input B display is left as it was and ",," is logged in
-        ' place of a B value.
+        ' With bytDirection nonzero, the input B display is left as it was and an empty field is
+        ' logged in place of a B value.
         If (stDigitalInputSetup.bytDirection <> 0) Then
-            strDataLogString = strDataLogString + ",,"
+            strDataLogString = strDataLogString + ","
         Else
             ' Same rules as input A, using bit &H20 and the B minimum frequency.
             If (((intStatusBits And &H20) <> 0) Or (Math.Abs(dblInputB) <= stDigitalInputSetup.sngBMinFrequency)) Then 'if STOP set (control is white) or selected digital input is OFF
@@ -790,13 +790,14 @@ Partial Public Class FormMain
     End Sub
     ''' <summary>
     ''' Returns everything up to and including the last backslash. "C:\data\run.csv" gives
-    ''' "C:\data\". A name with no backslash gives an empty string. strFilename is not modified.
+    ''' "C:\data\". A forward slash, as a Mono file dialog gives, counts as a backslash. A name
+    ''' with neither gives an empty string. strFilename is not modified.
     ''' </summary>
     Public Function GetPath(ByRef strFilename As String) As String
         Dim strPath As String = String.Empty
         Dim temp() As String
 
-        temp = Split(strFilename, "\", -1)
+        temp = Split(strFilename.Replace("/", "\"), "\", -1)
         Dim Index As Integer
         For Index = 0 To temp.Length - 2
             strPath = strPath + temp(Index) + "\"
