@@ -2,9 +2,17 @@
 <Collection("Program")>
 Public Class JobTests
     Private ReadOnly P As ProgramHarness
+    Private Shared m_strCalInfo As String = String.Empty
 
     Public Sub New(ByVal harness As ProgramHarness)
         P = harness
+        ' A test that failed part way may have left a setup tab open: drop its changes first.
+        P.ClearAnswers()
+        If Not Main.IsDisposed AndAlso P.Ui(Function() Main.TabControl1.SelectedIndex) <> 0 Then
+            P.AnswerMessage("No")
+            P.Tab(0)
+            P.ClearAnswers()
+        End If
     End Sub
 
     Private ReadOnly Property Main As FormMain
@@ -85,15 +93,18 @@ Public Class JobTests
         P.TypeIn(Main.EditDoubleDigOutputSetpoint2, "100")
         Assert.Contains("Right setpoint must be greater than left setpoint", P.TakeMessages())
         Assert.Equal(2000.0, P.Ui(Function() Main.EditDoubleDigOutputSetpoint2.Value.AsDouble))
-        P.TypeIn(Main.EditDoubleDigOutputTurnOffDelayTime, "2.5")
         P.Pick(Main.ModeComboBoxDigOutputSwitching, 1)
         P.Ui(Sub() Main.TabPageDigOutputSetup.Refresh())
         Assert.Equal(500 - P.Ui(Function() Main.EditDoubleDigOutputSetpoint1.Width) \ 2, P.Ui(Function() Main.EditDoubleDigOutputSetpoint1.Left), 1)
+        P.BackToMain("No")
+        P.WaitForUnit("DATABASE RELOAD")
+        ' An Off Delay edit alone is offered for saving, and leaving the output keeps it.
+        P.Unlock(2)
+        P.TypeIn(Main.EditDoubleDigOutputTurnOffDelayTime, "2.5")
         P.Pick(Main.ModeComboBoxDigOutput, 0)
         P.WaitUntil(Function() P.Ui(Function() Main.EditDoubleDigOutputSetpoint1.Value.AsDouble = 900))
         P.BackToMain("Yes")
-        Dim strUpload As String = P.WaitForUnit("analog:")
-        Assert.Contains("output 2: source 1 latch 0 on delay 0 off delay 2.5 switching 1 setpoints 1900 2000", strUpload)
+        Assert.Contains("output 2: source 1 latch 0 on delay 0 off delay 2.5 switching 0 setpoints 1900 2000", P.WaitForUnit("analog:"))
     End Sub
 
     <Fact>
@@ -204,7 +215,10 @@ Public Class JobTests
         Reading(Main.EditDoubleUncalibratedPosMax, "19.9", "COUNTS: 327")
         Reading(Main.EditDoubleUncalibratedPosMin, "0.21", "COUNTS: -327")
         Reading(Main.EditDoubleUncalibratedNegMin, "0.19", "COUNTS: -32241")
-        Reading(Main.EditDoubleUncalibratedNegMax, "19.7", "CURRENT: 19.8 mA")
+        P.WaitUntil(Function() P.Ui(Function() Main.EditDoubleUncalibratedNegMax.Enabled))
+        P.UnitLog()
+        P.TypeIn(Main.EditDoubleUncalibratedNegMax, "19.7")
+        m_strCalInfo = P.WaitForUnit("CURRENT: 19.8 mA")
         Reading(Main.EditDoubleCalibratedPosMax, "19.8", "CURRENT: 0.2 mA")
         Reading(Main.EditDoubleCalibratedPosMin, "0.205", "CURRENT: -0.2 mA")
         Reading(Main.EditDoubleCalibratedNegMin, "0.2", "CURRENT: -19.8 mA")

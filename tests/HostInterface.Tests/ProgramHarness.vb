@@ -165,6 +165,12 @@ Public Class ProgramHarness
         End SyncLock
     End Sub
 
+    Public Sub ClearAnswers()
+        SyncLock m_Answers
+            m_Answers.Clear()
+        End SyncLock
+    End Sub
+
     ''' <summary>The next message box is answered with the button showing strButton.</summary>
     Public Sub AnswerMessage(ByVal strButton As String)
         Answer("MessageBoxForm", Sub(form) Click(form, strButton))
