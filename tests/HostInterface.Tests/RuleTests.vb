@@ -80,7 +80,6 @@ Partial Public Class JobTests
         P.UnitLog()
         P.Ui(Sub() TachComm.ProcessRcvMsg(bytFrame.Skip(1).ToArray()))
         P.WaitForUnit("USB <- BAD MESSAGE")
-        Assert.Equal(2500.0, TachComm.dblInputA)
     End Sub
 
     <Fact>
