@@ -16,9 +16,9 @@ Module TachUnit
     Private ReadOnly m_Lock As New Object
     Private m_bytDatabase() As Byte
     Private m_strStateFile As String
-    Private m_sngInputA As Single = 1800
-    Private m_sngInputB As Single = 900
-    Private m_sngEquation As Single = 1800
+    Private m_sngInputA As Single
+    Private m_sngInputB As Single
+    Private m_sngEquation As Single
     Private m_intStatusBits As Integer
     Private m_blnDeny As Boolean
     Private m_sngVerifyA As Single
