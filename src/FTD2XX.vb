@@ -8,7 +8,6 @@ Module FTD2XX
 
     Public Const FT_OK As Int32 = 0
 
-    Public Const FT_LIST_NUMBER_ONLY As Int32 = &H80000000
     Public Const FT_LIST_BY_INDEX As Int32 = &H40000000
     Public Const FT_OPEN_BY_DESCRIPTION As Int32 = 2
 

@@ -267,8 +267,8 @@ Module TachComm
         Dim SecurityAttr As SECURITY_ATTRIBUTES
 
         ' Auto-reset event (bManualReset 0), created unsignalled. FT_SetEventNotification below
-        ' ties it to incoming characters. The empty name leaves the event unnamed, as Nothing would; Mono
-        ' cannot marshal Nothing through the Declare's ByVal String.
+        ' ties it to incoming characters. The empty name leaves the event unnamed, as Nothing
+        ' would; Mono cannot marshal Nothing through the Declare's ByVal String.
         m_inthRcvEvent = CreateEvent(SecurityAttr, 0, 0, String.Empty)
         If m_inthRcvEvent = 0 Then
             MsgBox("Create receive event failed")

@@ -264,15 +264,7 @@ Namespace Iocomp.Classes
         Inherits PlotObject
         Friend Owner As Control
         Friend ReadOnly Points As New List(Of PointF)
-        Private m_Color As Color = Color.Red
-        Public Property Color As Color
-            Get
-                Return m_Color
-            End Get
-            Set(ByVal value As Color)
-                m_Color = value
-            End Set
-        End Property
+        Public Property Color As Color = Color.Red
         ''' <summary>Adds a point at the given time (held as an OLE date, in days).</summary>
         Public Sub AddXY(ByVal dtmX As DateTime, ByVal dblY As Double)
             Points.Add(New PointF(CSng(dtmX.ToOADate() - Date.Today.ToOADate()), CSng(dblY)))
@@ -385,7 +377,6 @@ Namespace Iocomp.Classes
     End Class
 
     Public Class SwitchPanelSettings
-        Friend Owner As Control
         Public Property PositionCount As Integer = 2
         Public Property PositionText1 As String = String.Empty
         Public Property PositionText2 As String = String.Empty

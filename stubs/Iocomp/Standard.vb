@@ -289,7 +289,6 @@ Namespace Iocomp.Instrumentation.Standard
     Public Class Led
         Inherits Control
         Public ReadOnly Property Value As ValueBoolean
-        Protected ColorOn As Color = Color.Lime
 
         Public Sub New()
             Value = New ValueBoolean(AddressOf ChangeValue)
@@ -309,7 +308,7 @@ Namespace Iocomp.Instrumentation.Standard
         End Sub
 
         Protected Sub DrawLed(ByVal g As Graphics, ByVal rect As Rectangle)
-            Using brLed As New SolidBrush(If(Value.m_blnValue, ColorOn, Color.DarkGreen))
+            Using brLed As New SolidBrush(If(Value.m_blnValue, Color.Lime, Color.DarkGreen))
                 g.FillEllipse(brLed, rect)
             End Using
             g.DrawEllipse(Pens.Gray, rect)
