@@ -87,13 +87,8 @@ int FT_ResetDevice(int handle) { return valid(handle) ? FT_OK : FT_INVALID_HANDL
 
 int FT_SetBaudRate(int handle, unsigned int baud)
 {
-    struct termios tio;
-    if (!valid(handle)) return FT_INVALID_HANDLE;
-    if (baud == 19200 && tcgetattr(port_fd, &tio) == 0) {
-        cfsetspeed(&tio, B19200);
-        tcsetattr(port_fd, TCSANOW, &tio);
-    }
-    return FT_OK;
+    (void)baud;
+    return valid(handle) ? FT_OK : FT_INVALID_HANDLE;
 }
 
 int FT_SetDataCharacteristics(int handle, unsigned char bits, unsigned char stop, unsigned char parity)
