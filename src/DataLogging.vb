@@ -39,11 +39,13 @@ Module DataLogging
 
             'Create a text file
             swDataLog = System.IO.File.CreateText(strFilename)
+            Using swDataLog
 
-            'Create the header and write to the file
-            swDataLog.WriteLine("Time,Input A,Input B,Equation,Alarm,Dig 1,Dig 2,Relay 1,Relay 2")
-            swDataLog.Flush()
-            swDataLog.Close()
+                'Create the header and write to the file
+                swDataLog.WriteLine("Time,Input A,Input B,Equation,Alarm,Dig 1,Dig 2,Relay 1,Relay 2")
+                swDataLog.Flush()
+                swDataLog.Close()
+            End Using
             Return True
 
         Catch excError
@@ -78,12 +80,14 @@ Module DataLogging
 
             'Open the file in append mode
             swDataLog = System.IO.File.AppendText(strFilename)
+            Using swDataLog
 
-            ' The time column is added here, so strOutputLine must carry the other eight header
-            ' columns in order.
-            swDataLog.WriteLine(DateTime.Now.ToString & "," & strOutputLine)
-            swDataLog.Flush()
-            swDataLog.Close()
+                ' The time column is added here, so strOutputLine must carry the other eight header
+                ' columns in order.
+                swDataLog.WriteLine(DateTime.Now.ToString & "," & strOutputLine)
+                swDataLog.Flush()
+                swDataLog.Close()
+            End Using
             Return True
 
         Catch excError

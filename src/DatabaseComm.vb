@@ -538,13 +538,15 @@ Module DatabaseComm
 
             ' FileMode.Create replaces any existing file of that name.
             fsDatabase = New System.IO.FileStream(strFileName, System.IO.FileMode.Create)
-            bwDatabase = New System.IO.BinaryWriter(fsDatabase)
-            ' The file layout is one size byte followed by the whole array. For bytBinaryDatabase
-            ' that is all 256 bytes, so the file holds padding past the declared size.
-            bwDatabase.Write(bytDatabaseSize)
-            bwDatabase.Write(bytDatabase)
-            bwDatabase.Flush()
-            bwDatabase.Close()
+            Using fsDatabase
+                bwDatabase = New System.IO.BinaryWriter(fsDatabase)
+                ' The file layout is one size byte followed by the whole array. For bytBinaryDatabase
+                ' that is all 256 bytes, so the file holds padding past the declared size.
+                bwDatabase.Write(bytDatabaseSize)
+                bwDatabase.Write(bytDatabase)
+                bwDatabase.Flush()
+                bwDatabase.Close()
+            End Using
             Return True
 
         Catch excError As Exception
@@ -579,7 +581,7 @@ Module DatabaseComm
                 Return False
             End If
 
-            fsDatabase = New System.IO.FileStream(strFileName, System.IO.FileMode.Open)
+            fsDatabase = New System.IO.FileStream(strFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             brDatabase = New System.IO.BinaryReader(fsDatabase)
             ' The size byte goes to bytBinaryDatabaseSize whichever array is being read.
             bytBinaryDatabaseSize = brDatabase.ReadByte()
@@ -591,6 +593,7 @@ Module DatabaseComm
             Return True
 
         Catch excError As Exception
+            If fsDatabase IsNot Nothing Then fsDatabase.Close()
             'Display error message to the user
             MsgBox(excError.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, _
                 "Error Reading Database")

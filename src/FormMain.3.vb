@@ -211,6 +211,8 @@ Partial Public Class FormMain
 
         Catch ex As Exception
 
+            ' The file is closed here too, so the WriteCfg that follows in Load can replace it.
+            If fsCfgFile IsNot Nothing Then fsCfgFile.Close()
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Read Cfg")
             Return False
 
@@ -229,23 +231,25 @@ Partial Public Class FormMain
             ' An existing file is truncated first, so an exception midway leaves it holding only
             ' the fields written so far.
             fsCfgFile = New FileStream(Application.UserAppDataPath & strFileName, FileMode.Create)
+            Using fsCfgFile
 
-            bwCfgFile = New BinaryWriter(fsCfgFile)
+                bwCfgFile = New BinaryWriter(fsCfgFile)
 
-            bwCfgFile.Write(ModeComboBoxKeyboardLock.Value.AsInteger)
-            bwCfgFile.Write(ComPort)
-            bwCfgFile.Write(EditDoublePlotInputALowLimit.Value.AsDouble)
-            bwCfgFile.Write(EditDoublePlotInputAHighLimit.Value.AsDouble)
-            bwCfgFile.Write(EditDoublePlotInputBLowLimit.Value.AsDouble)
-            bwCfgFile.Write(EditDoublePlotInputBHighLimit.Value.AsDouble)
-            bwCfgFile.Write(EditDoublePlotEquationLowLimit.Value.AsDouble)
-            bwCfgFile.Write(EditDoublePlotEquationHighLimit.Value.AsDouble)
-            bwCfgFile.Write(m_strDatabaseFiles)
-            bwCfgFile.Write(m_strLogFiles)
-            bwCfgFile.Flush()
+                bwCfgFile.Write(ModeComboBoxKeyboardLock.Value.AsInteger)
+                bwCfgFile.Write(ComPort)
+                bwCfgFile.Write(EditDoublePlotInputALowLimit.Value.AsDouble)
+                bwCfgFile.Write(EditDoublePlotInputAHighLimit.Value.AsDouble)
+                bwCfgFile.Write(EditDoublePlotInputBLowLimit.Value.AsDouble)
+                bwCfgFile.Write(EditDoublePlotInputBHighLimit.Value.AsDouble)
+                bwCfgFile.Write(EditDoublePlotEquationLowLimit.Value.AsDouble)
+                bwCfgFile.Write(EditDoublePlotEquationHighLimit.Value.AsDouble)
+                bwCfgFile.Write(m_strDatabaseFiles)
+                bwCfgFile.Write(m_strLogFiles)
+                bwCfgFile.Flush()
 
-            bwCfgFile.Close()
-            fsCfgFile.Close()
+                bwCfgFile.Close()
+                fsCfgFile.Close()
+            End Using
 
             Return True
 

@@ -440,6 +440,7 @@ Partial Public Class FormMain
 
         ' The dialog is modal and owned by the main form.
         frmComPort.ShowDialog(Me)
+        frmComPort.Dispose()
     End Sub
     Private Sub chkPlotInputA_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkPlotInputA.CheckStateChanged
         ' The plot form exists only while the box is checked. It is closed, disposed and cleared

@@ -64,7 +64,7 @@ Public Class FormPlotEquation
 
 
         ' This pads the Y axis around the limits. For example, limits 10 and 50 give an axis from
-        ' 8 to 60.
-        FormMain.m_frmMain.m_frmPlotEquation.PlotEquation.YAxes(0).ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotEquationLowLimit.Value.AsDouble * 0.8, FormMain.m_frmMain.EditDoublePlotEquationHighLimit.Value.AsDouble * 1.2)
+        ' 8 to 60, and limits -10 and -5 one from -12 to -4.
+        FormMain.m_frmMain.m_frmPlotEquation.PlotEquation.YAxes(0).ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotEquationLowLimit.Value.AsDouble - Math.Abs(FormMain.m_frmMain.EditDoublePlotEquationLowLimit.Value.AsDouble) * 0.2, FormMain.m_frmMain.EditDoublePlotEquationHighLimit.Value.AsDouble + Math.Abs(FormMain.m_frmMain.EditDoublePlotEquationHighLimit.Value.AsDouble) * 0.2)
     End Sub
 End Class

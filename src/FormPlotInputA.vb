@@ -41,8 +41,8 @@ Public Class FormPlotInputA
         ' Start min high and max low so the first value replaces both.
         m_dblMinValue = 1.0E+99
         m_dblMaxValue = -1.0E+99
-        ' Low 10, high 50 gives a Y range of 8 to 60.
-        FormMain.m_frmMain.m_frmPlotA.PlotInputA.YAxes(0).ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotInputALowLimit.Value.AsDouble * 0.8, FormMain.m_frmMain.EditDoublePlotInputAHighLimit.Value.AsDouble * 1.2)
+        ' Low 10, high 50 gives a Y range of 8 to 60, and low -10, high -5 one of -12 to -4.
+        FormMain.m_frmMain.m_frmPlotA.PlotInputA.YAxes(0).ScaleRange.SetMinMax(FormMain.m_frmMain.EditDoublePlotInputALowLimit.Value.AsDouble - Math.Abs(FormMain.m_frmMain.EditDoublePlotInputALowLimit.Value.AsDouble) * 0.2, FormMain.m_frmMain.EditDoublePlotInputAHighLimit.Value.AsDouble + Math.Abs(FormMain.m_frmMain.EditDoublePlotInputAHighLimit.Value.AsDouble) * 0.2)
     End Sub
 
 End Class

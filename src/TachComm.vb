@@ -137,8 +137,8 @@ Module TachComm
         Dim Description As String = vbNullChar
 
         If m_intUSBHandle <> -1 Then
-            'already initialized so close port
-            FT_Close(m_intUSBHandle)
+            'already initialized so close port, its receive thread and event
+            CloseUSBComm()
         End If
         m_intUSBHandle = -1
         m_blnCommEnabled = False
@@ -279,6 +279,7 @@ Module TachComm
         If FT_Status <> FT_OK Then
             MsgBox("Set Event Notification failed")
             CloseHandle(m_inthRcvEvent)
+            m_inthRcvEvent = 0
             StartUSBReceiveProcess = FALSE
             Exit Function
         End If
@@ -752,9 +753,9 @@ Module TachComm
     Public Function SendMsg(ByRef bytMsg() As Byte, ByVal intMsgLength As Integer) As Boolean
 
         If ComPort = 0 Then
-            SendMsgUSB(bytMsg, intMsgLength)
+            Return SendMsgUSB(bytMsg, intMsgLength)
         Else
-            SendMsgSerial(bytMsg, intMsgLength)
+            Return SendMsgSerial(bytMsg, intMsgLength)
         End If
     End Function
 

@@ -323,6 +323,11 @@ Public Class JobTests
         ChooseLink(0)
         Assert.Equal(0S, BitConverter.ToInt16(CfgBytes(), 4))
         P.WaitForUnit("USB <- IDLE")
+        ' Opening USB again while it runs ends the receive thread that was reading it.
+        Dim thrReceive As Threading.Thread = CType(GetType(TachComm).GetField("m_RcvThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Threading.Thread)
+        Assert.True(P.Ui(Function() TachComm.InitUSBComm()))
+        Assert.True(thrReceive.Join(5000))
+        P.WaitForUnit("USB <- IDLE")
     End Sub
 
     <Fact>

@@ -125,6 +125,10 @@ Partial Public Class JobTests
             Assert.Equal("/tmp/log", FormMain.m_strLogFiles)
             Assert.False(P.Ui(Function() Main.ReadCfg("\Missing.cfg")))
             Assert.Contains("Couldn't Open Cfg File", P.TakeMessages())
+            ' A cut-short config is reported and left closed, so Load's WriteCfg can replace it.
+            File.WriteAllBytes(Path.Combine(Application.UserAppDataPath, "Test.cfg"), bytKept.Take(10).ToArray())
+            Assert.False(P.Ui(Function() Main.ReadCfg("\Test.cfg")))
+            Assert.True(P.Ui(Function() Main.WriteCfg("\Test.cfg")))
         Finally
             File.WriteAllBytes(strCfg, bytKept)
             P.Ui(Function() Main.ReadCfg(FormMain.CFG_FILENAME))
