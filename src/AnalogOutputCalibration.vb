@@ -150,7 +150,7 @@ Module AnalogOutputCalibration
                 FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX, FALSE)
                 ' Math.Abs lets the user enter the reading with either sign. The negative cases
                 ' below use -Math.Abs so that a typed sign cannot flip the comparison.
-                If (WithInTolerance(Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedPosMax.Value.AsDouble), POS_MAX_CURRENT)) Then
+                If (WithinTolerance(Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedPosMax.Value.AsDouble), POS_MAX_CURRENT)) Then
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX, "Pass")
                 Else
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX, "Fail")
@@ -164,7 +164,7 @@ Module AnalogOutputCalibration
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_POS_MIN
                 FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, FALSE)
-                If (WithInTolerance(Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedPosMin.Value.AsDouble), POS_MIN_CURRENT)) Then
+                If (WithinTolerance(Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedPosMin.Value.AsDouble), POS_MIN_CURRENT)) Then
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, "Pass")
                 Else
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, "Fail")
@@ -180,7 +180,7 @@ Module AnalogOutputCalibration
                 FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, FALSE)
                 ' NEG_MIN_CURRENT is negative, so the reading is made negative before it is
                 ' compared.
-                If (WithInTolerance(-Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedNegMin.Value.AsDouble), NEG_MIN_CURRENT)) Then
+                If (WithinTolerance(-Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedNegMin.Value.AsDouble), NEG_MIN_CURRENT)) Then
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, "Pass")
                 Else
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, "Fail")
@@ -194,7 +194,7 @@ Module AnalogOutputCalibration
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_NEG_MAX
                 FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, FALSE)
-                If (WithInTolerance(-Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedNegMax.Value.AsDouble), NEG_MAX_CURRENT)) Then
+                If (WithinTolerance(-Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedNegMax.Value.AsDouble), NEG_MAX_CURRENT)) Then
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, "Pass")
                 Else
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, "Fail")
@@ -232,11 +232,11 @@ Module AnalogOutputCalibration
 
     End Sub
 
-    Private Function WithInTolerance(ByVal dblMeasuredValue As Double, ByVal dblReferenceValue As Double) As Boolean
+    Private Function WithinTolerance(ByVal dblMeasuredValue As Double, ByVal dblReferenceValue As Double) As Boolean
 
         ' The check is inclusive and absolute, not a percentage. Against 19.8, a reading of 19.805
         ' passes and 19.81 fails.
-        WithInTolerance = Math.Abs(dblMeasuredValue - dblReferenceValue) <= ANALOG_OUTPUT_CAL_TOLERANCE
+        WithinTolerance = Math.Abs(dblMeasuredValue - dblReferenceValue) <= ANALOG_OUTPUT_CAL_TOLERANCE
 
     End Function
 

@@ -17,7 +17,7 @@ Module DataLogging
     '***********************************************************************************************************
     Public Function StartDataLogging() As Boolean
 
-        Dim strFilenameDOW As String
+        Dim strFilenameFolder As String
         Dim strFilenameDT As String
         Dim swDataLog As System.IO.StreamWriter
         Dim excError As Exception
@@ -30,12 +30,12 @@ Module DataLogging
             ' overwrites that file.
             strFilename &= Now.ToString
             'Keep the folder out of the character replacement, as a Mono folder path holds "/"
-            strFilenameDOW = strFilename.Substring(0, FormMain.m_strLogFiles.Length)
+            strFilenameFolder = strFilename.Substring(0, FormMain.m_strLogFiles.Length)
             strFilenameDT = strFilename.Substring(FormMain.m_strLogFiles.Length)
             strFilenameDT = Replace(strFilenameDT, "/", "-")
             strFilenameDT = Replace(strFilenameDT, ":", "-")
             strFilenameDT &= ".csv"
-            strFilename = strFilenameDOW & strFilenameDT
+            strFilename = strFilenameFolder & strFilenameDT
 
             'Create a text file
             swDataLog = System.IO.File.CreateText(strFilename)

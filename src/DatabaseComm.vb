@@ -46,7 +46,7 @@ Module DatabaseComm
         Dim stAscii As System.Text.Encoding
         Dim bCnvtr As New BinaryConvertor
         Dim intCnt As Integer
-        Dim inti As Integer
+        Dim intI As Integer
 
         stAscii = System.Text.Encoding.ASCII
 

@@ -24,10 +24,10 @@ Partial Public Class FormMain
                 Else
                     ' Floor of log10|x| is the decimal exponent. 5E10 gives 10 and is rejected,
                     ' 1E-10 gives -10 and is rejected, and 999999999 gives 8 and is accepted.
-                    Dim sngExponent As Double = Math.Floor(Math.Log10(Math.Abs(e.ValueNew)))
+                    Dim dblExponent As Double = Math.Floor(Math.Log10(Math.Abs(e.ValueNew)))
                     ' Log10(0) is negative infinity and would always fail the limit, so zero is
                     ' excluded first.
-                    If (e.ValueNew <> 0) AndAlso (Math.Abs(sngExponent) > 9) Then
+                    If (e.ValueNew <> 0) AndAlso (Math.Abs(dblExponent) > 9) Then
                         MsgBox("Exponent must be less than 10", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Value Error") 'cancel the event
                         e.Cancel = True
                         EditDoubleDigOutputSetpoint2.Focus()
@@ -47,8 +47,8 @@ Partial Public Class FormMain
                     e.Cancel = True
                     MsgBox("Min. Value must be less than max. value", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Value Error") 'cancel the event
                 Else
-                    Dim sngExponent As Double = Math.Floor(Math.Log10(Math.Abs(e.ValueNew)))
-                    If (e.ValueNew <> 0) AndAlso (Math.Abs(sngExponent) > 9) Then
+                    Dim dblExponent As Double = Math.Floor(Math.Log10(Math.Abs(e.ValueNew)))
+                    If (e.ValueNew <> 0) AndAlso (Math.Abs(dblExponent) > 9) Then
                         MsgBox("Exponent must be less than 10", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Value Error") 'cancel the event
                         e.Cancel = True
                         EditDoubleAnalogOutputMinValue.Focus()
@@ -68,8 +68,8 @@ Partial Public Class FormMain
                     e.Cancel = True
                     MsgBox("Max. Value must be greater than min. value", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Value Error") 'cancel the event
                 Else
-                    Dim sngExponent As Double = Math.Floor(Math.Log10(Math.Abs(e.ValueNew)))
-                    If (e.ValueNew <> 0) AndAlso (Math.Abs(sngExponent) > 9) Then
+                    Dim dblExponent As Double = Math.Floor(Math.Log10(Math.Abs(e.ValueNew)))
+                    If (e.ValueNew <> 0) AndAlso (Math.Abs(dblExponent) > 9) Then
                         MsgBox("Exponent must be less than 10", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Value Error") 'cancel the event
                         e.Cancel = True
                         EditDoubleAnalogOutputMaxValue.Focus()
@@ -796,12 +796,12 @@ Partial Public Class FormMain
     ''' </summary>
     Public Function GetPath(ByRef strFilename As String) As String
         Dim strPath As String = String.Empty
-        Dim temp() As String
+        Dim strParts() As String
 
-        temp = Split(strFilename.Replace("/", "\"), "\", -1)
+        strParts = Split(strFilename.Replace("/", "\"), "\", -1)
         Dim Index As Integer
-        For Index = 0 To temp.Length - 2
-            strPath = strPath + temp(Index) + "\"
+        For Index = 0 To strParts.Length - 2
+            strPath = strPath + strParts(Index) + "\"
         Next
         Return strPath
     End Function

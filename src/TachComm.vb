@@ -221,10 +221,10 @@ Module TachComm
     End Function
     Private Sub RcvThread()
         Dim Ctr As Integer
-        Dim reader As Int32
+        Dim intWaitResult As Int32
         Dim EventDWord As Int32
-        Dim RxBytes1 As Int32
-        Dim TxBytes1 As Int32
+        Dim RxBytes As Int32
+        Dim TxBytes As Int32
         Dim bytNewByte As Byte
         Dim intBytesReceived As Integer
 
@@ -233,18 +233,18 @@ Module TachComm
         Do While m_blnCommEnabled
             ' Wait for Event(s) to occur
 
-            reader = WaitForSingleObject(m_inthRcvEvent, 2000)
+            intWaitResult = WaitForSingleObject(m_inthRcvEvent, 2000)
 
             ' Determine if the Event was Rx, if so, read the data
 
-            If reader = 0 Then
+            If intWaitResult = 0 Then
 
-                FT_GetStatus(m_intUSBHandle, RxBytes1, TxBytes1, EventDWord)
+                FT_GetStatus(m_intUSBHandle, RxBytes, TxBytes, EventDWord)
                 If (EventDWord And FT_EVENT_RXCHAR) <> 0 Then
                     ' Bytes go through the parser one at a time. A zero-byte read means nothing
                     ' arrived within the read timeout, so the rest of the count is skipped until
                     ' the next event.
-                    For Ctr = 1 To RxBytes1
+                    For Ctr = 1 To RxBytes
                         FT_Status = FT_Read_Bytes(m_intUSBHandle, bytNewByte, 1, intBytesReceived)
                         If 0 = intBytesReceived Then
                             Exit For
@@ -627,13 +627,13 @@ Module TachComm
         FormMain.m_frmMain.DisplayControls()
     End Sub
     Public Function CalcChecksum(ByRef bytMsg() As Byte, ByVal intChecksumStart As Integer, ByVal intLength As Integer) As Byte
-        Dim [long] As Int64
+        Dim lngSum As Int64
         Dim intByteCtr As Integer
-        [long] = 0
+        lngSum = 0
         For intByteCtr = 0 To intLength - 1
-            [long] += bytMsg(intByteCtr + intChecksumStart)
+            lngSum += bytMsg(intByteCtr + intChecksumStart)
         Next
-        CalcChecksum = [long] And 255
+        CalcChecksum = lngSum And 255
     End Function
     Public Function ValidMsg(ByRef bytMsg() As Byte) As Boolean
         ' The receive buffer starts at the length byte because the start byte is not stored.
@@ -732,14 +732,14 @@ Module TachComm
     End Sub
 
     Public Function SendMsgUSB(ByRef bytMsg() As Byte, ByVal intMsgLength As Integer) As Boolean
-        Dim BytesWriten As Integer = 0
+        Dim BytesWritten As Integer = 0
         Dim RetVal As Integer
 
         ' Any unread bytes still in the device receive queue are discarded before each send.
         Call FT_Purge(m_intUSBHandle, FT_PURGE_RX)  ' Purge Rx buffer of any data
-        RetVal = FT_Write_Bytes(m_intUSBHandle, bytMsg(0), intMsgLength, BytesWriten)
+        RetVal = FT_Write_Bytes(m_intUSBHandle, bytMsg(0), intMsgLength, BytesWritten)
         ' A short write counts as a failure, the same as a bad status.
-        If RetVal <> FT_OK Or BytesWriten <> intMsgLength Then
+        If RetVal <> FT_OK Or BytesWritten <> intMsgLength Then
             Return False
         End If
 
