@@ -132,7 +132,7 @@ Module DatabaseComm
             ' Exactly four output records follow, each in the same field order.
             ' ParseBinaryDatabase reads the same four. With 4-byte floats each record is 19 bytes,
             ' 76 for all four.
-            For intI = 0 To 3
+            For intI = 0 To FormMain.MAX_DIGITAL_OUTPUTS - 1
                 bytBinaryDatabase(intCnt) = FormMain.stDigitalOutputSetup(intI).bytSource
                 intCnt += 1
                 bytBinaryDatabase(intCnt) = FormMain.stDigitalOutputSetup(intI).bytLatchMode
@@ -210,7 +210,7 @@ Module DatabaseComm
         ' This is an 11-byte scratch buffer, wide enough for a units field (11) and the security
         ' code field (9). It is reused, and only the first intUnitsStringCount bytes are decoded
         ' each time.
-        ReDim bytUnitsString(10)
+        ReDim bytUnitsString(MAX_UNITS_STRING)
 
         'Catch any exceptions
         Try
@@ -317,7 +317,7 @@ Module DatabaseComm
             intIndex += 1
             FormMain.stDigitalInputSetup.sngCounterBPreset = bCnvtr.BytesToFloat(bytBinaryDatabase, intIndex)
             ' intCnt is only the record number here; intIndex tracks the position in the buffer.
-            For intCnt = 0 To 3
+            For intCnt = 0 To FormMain.MAX_DIGITAL_OUTPUTS - 1
                 FormMain.stDigitalOutputSetup(intCnt).bytSource = bytBinaryDatabase(intIndex)
                 intIndex += 1
                 FormMain.stDigitalOutputSetup(intCnt).bytLatchMode = bytBinaryDatabase(intIndex)
@@ -350,7 +350,7 @@ Module DatabaseComm
             blnStringEndFound = False
             ' Indices 0 to 8 give 9 bytes: the security code field is MAX_SECURITY_CODE + 1 wide,
             ' narrower than the units fields.
-            For intCnt = 0 To 8
+            For intCnt = 0 To MAX_SECURITY_CODE
                 bytUnit = bytBinaryDatabase(intIndex)
                 If Not blnStringEndFound And bytUnit <> 0 Then      'A character that is not a termination (0)
                     bytUnitsString(intCnt) = bytUnit
@@ -448,16 +448,16 @@ Module DatabaseComm
             'Diagnostics Mode Info
             '********************************************************************************
             If FormMain.m_frmMain.SwitchLedDig1.Value.AsBoolean Then
-                bytInfo = bytInfo Or 1
+                bytInfo = bytInfo Or DIG1_STATUS
             End If
             If FormMain.m_frmMain.SwitchLedDig2.Value.AsBoolean Then
-                bytInfo = bytInfo Or 2
+                bytInfo = bytInfo Or DIG2_STATUS
             End If
             If FormMain.m_frmMain.SwitchLedRelay1.Value.AsBoolean Then
-                bytInfo = bytInfo Or 4
+                bytInfo = bytInfo Or RELAY1_STATUS
             End If
             If FormMain.m_frmMain.SwitchLedRelay2.Value.AsBoolean Then
-                bytInfo = bytInfo Or 8
+                bytInfo = bytInfo Or RELAY2_STATUS
             End If
             '********************************************************************************
 

@@ -275,10 +275,10 @@ Partial Public Class FormMain
             ' Type 0 shows the field as a maximum period and type 1 as a minimum frequency.
             ' Any other value leaves the label and units as they were.
             Select Case ModeComboBoxInputAType.Value.AsInteger
-                Case 0 'period
+                Case PERIOD_INPUT
                     lblAMinMax.Text = "   Max. Period:"
                     EditDoubleAMinFrequency.TextFormatting.UnitsText = " seconds"
-                Case 1 'frequency
+                Case FREQUENCY_INPUT
                     lblAMinMax.Text = "Min. Frequency:"
                     EditDoubleAMinFrequency.TextFormatting.UnitsText = " Hz"
             End Select
@@ -295,10 +295,10 @@ Partial Public Class FormMain
         If (ModeComboBoxMeterMode.Value.AsInteger = GlobalSharedEnums.METER_MODE.TACH_SPEED) Then
             lblInputBType.Text = "Input Type:"
             Select Case ModeComboBoxInputBType.Value.AsInteger
-                Case 0 'period
+                Case PERIOD_INPUT
                     lblBMinMax.Text = "   Max. Period:"
                     EditDoubleBMinFrequency.TextFormatting.UnitsText = " seconds"
-                Case 1 'frequency
+                Case FREQUENCY_INPUT
                     lblBMinMax.Text = "Min. Frequency:"
                     EditDoubleBMinFrequency.TextFormatting.UnitsText = " Hz"
             End Select

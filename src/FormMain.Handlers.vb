@@ -269,7 +269,7 @@ Partial Public Class FormMain
 
         m_blnAlarmHoldOffChanged = True
 
-        If (ModeComboBoxAlarmHoldOff.Value.AsInteger = 1) Then
+        If (ModeComboBoxAlarmHoldOff.Value.AsInteger = GlobalSharedEnums.SWITCH_OFF_ON.SWITCH_ON) Then
             m_blnAlarmHoldOffSetting = True
         Else
             m_blnAlarmHoldOffSetting = False
@@ -490,23 +490,23 @@ Partial Public Class FormMain
         Dim strDataLogString As String = String.Empty
         Dim blnInputOutOfLimits As Boolean = False
 
-        ' With bit &H200 (diagnostics) set, the low four bits are not treated as out of limits.
-        ' Otherwise any of bits &H1..&H8 marks the plotted points as out of limits.
-        If ((intStatusBits And &H200) <> 0) Then
+        ' In diagnostics mode the output bits are not treated as out of limits. Otherwise any
+        ' of them marks the plotted points as out of limits.
+        If ((intStatusBits And DIAGNOSTICS_MODE_STATUS) <> 0) Then
             blnInputOutOfLimits = False 'overrange is takencare off elsewhere
         Else
-            If ((intStatusBits And &HF) <> 0) Then 'under range states
+            If ((intStatusBits And ALARM_STATUS) <> 0) Then 'under range states
                 blnInputOutOfLimits = True
             Else
                 blnInputOutOfLimits = False
             End If
         End If
 
-        ' Bit &H10 or a reading at or below the A minimum frequency shows and logs a level word
-        ' instead of a number. Input type 0 gives "HIGH" and any other type gives "LOW".
-        If (((intStatusBits And &H10) <> 0) Or (Math.Abs(dblInputA) <= stDigitalInputSetup.sngAMinFrequency)) Then 'if STOP set (control is white) or selected digital input is OFF
+        ' Input A open or a reading at or below the A minimum frequency shows and logs a level
+        ' word instead of a number. Input type 0 gives "HIGH" and any other type gives "LOW".
+        If (((intStatusBits And INPUTA_OPEN_STATUS) <> 0) Or (Math.Abs(dblInputA) <= stDigitalInputSetup.sngAMinFrequency)) Then 'if STOP set (control is white) or selected digital input is OFF
             DisplayDoubleInputA.Visible = False
-            If (stDigitalInputSetup.bytInputAType = 0) Then
+            If (stDigitalInputSetup.bytInputAType = PERIOD_INPUT) Then
                 DisplayStringInputA.Value.AsString = "HIGH"
                 strDataLogString = strDataLogString + "HIGH" + ","
             Else
@@ -515,11 +515,11 @@ Partial Public Class FormMain
             End If
             DisplayStringInputA.Visible = True
         Else
-            ' Bit &H40 shows the opposite word from the STOP case: type 0 gives "LOW". No plot
-            ' point is added for either text state.
-            If ((intStatusBits And &H40) <> 0) Then 'UNDER A MIN(AIN)
+            ' Input A overflow shows the opposite word from the STOP case: type 0 gives "LOW". No
+            ' plot point is added for either text state.
+            If ((intStatusBits And INPUTA_OVERFLOW_STATUS) <> 0) Then 'UNDER A MIN(AIN)
                 DisplayDoubleInputA.Visible = False
-                If (stDigitalInputSetup.bytInputAType = 0) Then
+                If (stDigitalInputSetup.bytInputAType = PERIOD_INPUT) Then
                     DisplayStringInputA.Value.AsString = "LOW"
                     strDataLogString = strDataLogString + "LOW" + ","
                 Else
@@ -537,11 +537,11 @@ Partial Public Class FormMain
                 ' 1.1 stays exponential if it already was, and 80000 stays fixed if it already
                 ' was.
                 If DisplayDoubleInputA.TextFormatting.Style = Types.TextFormatDoubleStyle.Exponential Then
-                    If ((Math.Abs(dblInputA) > 1.3) And (Math.Abs(dblInputA) < 70000)) Then
+                    If ((Math.Abs(dblInputA) > MAX_LOW_SCIENTIFIC_NOTATION_DISPLAY) And (Math.Abs(dblInputA) < MIN_SCIENTIFIC_NOTATION_DISPLAY)) Then
                         DisplayDoubleInputA.TextFormatting.Style = Types.TextFormatDoubleStyle.Fixed
                     End If
                 Else
-                    If ((Math.Abs(dblInputA) < 1) Or (Math.Abs(dblInputA) >= 100000)) Then
+                    If ((Math.Abs(dblInputA) < MIN_FIXED_POINT_DISPLAY) Or (Math.Abs(dblInputA) >= MAX_FIXED_POINT_DISPLAY)) Then
                         DisplayDoubleInputA.TextFormatting.Style = Types.TextFormatDoubleStyle.Exponential
                     End If
                 End If
@@ -568,10 +568,10 @@ Partial Public Class FormMain
         If (stDigitalInputSetup.bytDirection <> 0) Then
             strDataLogString = strDataLogString + ","
         Else
-            ' Same rules as input A, using bit &H20 and the B minimum frequency.
-            If (((intStatusBits And &H20) <> 0) Or (Math.Abs(dblInputB) <= stDigitalInputSetup.sngBMinFrequency)) Then 'if STOP set (control is white) or selected digital input is OFF
+            ' Same rules as input A, using the input B bits and minimum frequency.
+            If (((intStatusBits And INPUTB_OPEN_STATUS) <> 0) Or (Math.Abs(dblInputB) <= stDigitalInputSetup.sngBMinFrequency)) Then 'if STOP set (control is white) or selected digital input is OFF
                 DisplayDoubleInputB.Visible = False
-                If (stDigitalInputSetup.bytInputBType = 0) Then
+                If (stDigitalInputSetup.bytInputBType = PERIOD_INPUT) Then
                     DisplayStringInputB.Value.AsString = "HIGH"
                     strDataLogString = strDataLogString + "HIGH" + ","
                 Else
@@ -580,10 +580,11 @@ Partial Public Class FormMain
                 End If
                 DisplayStringInputB.Visible = True
             Else
-                ' Bit &H80 is the B counterpart of bit &H40, with the same inverted words.
-                If ((intStatusBits And &H80) <> 0) Then 'UNDER B MIN(BIN)
+                ' Input B overflow is the counterpart of input A overflow, with the same inverted
+                ' words.
+                If ((intStatusBits And INPUTB_OVERFLOW_STATUS) <> 0) Then 'UNDER B MIN(BIN)
                     DisplayDoubleInputB.Visible = False
-                    If (stDigitalInputSetup.bytInputBType = 0) Then
+                    If (stDigitalInputSetup.bytInputBType = PERIOD_INPUT) Then
                         DisplayStringInputB.Value.AsString = "LOW"
                         strDataLogString = strDataLogString + "LOW" + ","
                     Else
@@ -598,11 +599,11 @@ Partial Public Class FormMain
                     ' Same hysteresis thresholds as input A: 1.3/70000 to go fixed, 1/100000 to go
                     ' exponential.
                     If DisplayDoubleInputB.TextFormatting.Style = Types.TextFormatDoubleStyle.Exponential Then
-                        If ((Math.Abs(dblInputB) > 1.3) And (Math.Abs(dblInputB) < 70000)) Then
+                        If ((Math.Abs(dblInputB) > MAX_LOW_SCIENTIFIC_NOTATION_DISPLAY) And (Math.Abs(dblInputB) < MIN_SCIENTIFIC_NOTATION_DISPLAY)) Then
                             DisplayDoubleInputB.TextFormatting.Style = Types.TextFormatDoubleStyle.Fixed
                         End If
                     Else
-                        If ((Math.Abs(dblInputB) < 1) Or (Math.Abs(dblInputB) >= 100000)) Then
+                        If ((Math.Abs(dblInputB) < MIN_FIXED_POINT_DISPLAY) Or (Math.Abs(dblInputB) >= MAX_FIXED_POINT_DISPLAY)) Then
                             DisplayDoubleInputB.TextFormatting.Style = Types.TextFormatDoubleStyle.Exponential
                         End If
                     End If
@@ -638,7 +639,7 @@ Partial Public Class FormMain
 
             ' Unlike the inputs, the equation style is chosen afresh on every update, with no
             ' hysteresis. A value of exactly 1 shows fixed, and 0.99 shows exponential.
-            If ((Math.Abs(dblEquation) < 1) Or (Math.Abs(dblEquation) >= 100000)) Then
+            If ((Math.Abs(dblEquation) < MIN_FIXED_POINT_DISPLAY) Or (Math.Abs(dblEquation) >= MAX_FIXED_POINT_DISPLAY)) Then
                 DisplayDoubleEquation.TextFormatting.Style = Types.TextFormatDoubleStyle.Exponential
             Else
                 DisplayDoubleEquation.TextFormatting.Style = Types.TextFormatDoubleStyle.Fixed
@@ -654,13 +655,12 @@ Partial Public Class FormMain
             End If
         End If
 
-        ' LED 0 is always off in diagnostics mode. Otherwise it is on when any of the low four
-        ' status bits is set.
-        If ((intStatusBits And &H200) <> 0) Then
+        ' LED 0 is always off in diagnostics mode. Otherwise it is on when any output bit is set.
+        If ((intStatusBits And DIAGNOSTICS_MODE_STATUS) <> 0) Then
             MatrixLedsOutputStatus.Leds(0).Value = False
             strDataLogString = strDataLogString + "OFF" + ","
         Else
-            If ((intStatusBits And &HF) <> 0) Then
+            If ((intStatusBits And ALARM_STATUS) <> 0) Then
                 MatrixLedsOutputStatus.Leds(0).Value = True
                 strDataLogString = strDataLogString + "ON" + ","
             Else
@@ -677,7 +677,7 @@ Partial Public Class FormMain
             strDataLogString = strDataLogString + "OFF" + ","
         Else
             MatrixLedsOutputStatus.Leds(1).Visible = True
-            If ((intStatusBits And &H1) <> 0) Then 'active
+            If ((intStatusBits And DIG1_STATUS) <> 0) Then 'active
                 MatrixLedsOutputStatus.Leds(1).Value = True
                 strDataLogString = strDataLogString + "ON" + ","
             Else
@@ -691,7 +691,7 @@ Partial Public Class FormMain
             strDataLogString = strDataLogString + "OFF" + ","
         Else
             MatrixLedsOutputStatus.Leds(2).Visible = True
-            If ((intStatusBits And &H2) <> 0) Then 'active
+            If ((intStatusBits And DIG2_STATUS) <> 0) Then 'active
                 MatrixLedsOutputStatus.Leds(2).Value = True
                 strDataLogString = strDataLogString + "ON" + ","
             Else
@@ -706,7 +706,7 @@ Partial Public Class FormMain
             strDataLogString = strDataLogString + "OFF" + ","
         Else
             MatrixLedsOutputStatus.Leds(3).Visible = True
-            If ((intStatusBits And &H4) <> 0) Then 'active
+            If ((intStatusBits And RELAY1_STATUS) <> 0) Then 'active
                 MatrixLedsOutputStatus.Leds(3).Value = True
                 strDataLogString = strDataLogString + "ON" + ","
             Else
@@ -720,7 +720,7 @@ Partial Public Class FormMain
             strDataLogString = strDataLogString + "OFF" + ","
         Else
             MatrixLedsOutputStatus.Leds(4).Visible = True
-            If ((intStatusBits And &H8) <> 0) Then 'active
+            If ((intStatusBits And RELAY2_STATUS) <> 0) Then 'active
                 MatrixLedsOutputStatus.Leds(4).Value = True
                 strDataLogString = strDataLogString + "ON" + ","
             Else
@@ -732,17 +732,17 @@ Partial Public Class FormMain
 
         ' These mode flags are overwritten from the status bits on every update, whatever was set
         ' before.
-        If ((intStatusBits And &H100) <> 0) Then
+        If ((intStatusBits And VERIFY_MODE_STATUS) <> 0) Then
             m_blnVerifyMode = True
         Else
             m_blnVerifyMode = False
         End If
-        If ((intStatusBits And &H200) <> 0) Then
+        If ((intStatusBits And DIAGNOSTICS_MODE_STATUS) <> 0) Then
             m_blnDiagnosticsMode = True
         Else
             m_blnDiagnosticsMode = False
         End If
-        If ((intStatusBits And &H400) <> 0) Then
+        If ((intStatusBits And ALARM_HOLDOFF_STATUS) <> 0) Then
             m_blnAlarmHoldOff = True
         Else
             m_blnAlarmHoldOff = False

@@ -55,7 +55,7 @@ Partial Public Class FormMain
         Me.MenuProgramDatabaseOpen.Enabled = False
         Me.MenuProgramDatabaseSave.Enabled = False
 
-        ModeComboBoxMeterMode.Value.AsInteger = 0
+        ModeComboBoxMeterMode.Value.AsInteger = TACH_MODE
 
         DisplayControls()
 
@@ -463,7 +463,7 @@ Partial Public Class FormMain
 
             End With
 
-            For intIndex As Integer = 0 To 3
+            For intIndex As Integer = 0 To MAX_DIGITAL_OUTPUTS - 1
 
                 With stDigitalOutputSetup(intIndex)
 
@@ -509,7 +509,7 @@ Partial Public Class FormMain
 
         Dim blnEnable As Boolean
 
-        If 0 = ModeComboBoxMeterMode.Value.AsInteger Then
+        If GlobalSharedEnums.METER_MODE.TACH_SPEED = ModeComboBoxMeterMode.Value.AsInteger Then
 
             blnEnable = True
 
@@ -676,11 +676,11 @@ Partial Public Class FormMain
         ' Items are rebuilt before Value is set so that the stored 0 or 1 selects the matching
         ' caption.
         ModeComboBoxInputAType.Items.Clear()
-        ModeComboBoxInputAType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(0, "Period"))
-        ModeComboBoxInputAType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(1, "Frequency"))
+        ModeComboBoxInputAType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(PERIOD_INPUT, "Period"))
+        ModeComboBoxInputAType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(FREQUENCY_INPUT, "Frequency"))
         ModeComboBoxInputBType.Items.Clear()
-        ModeComboBoxInputBType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(0, "Period"))
-        ModeComboBoxInputBType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(1, "Frequency"))
+        ModeComboBoxInputBType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(PERIOD_INPUT, "Period"))
+        ModeComboBoxInputBType.Items.Add(New Iocomp.Classes.ModeComboBoxItem(FREQUENCY_INPUT, "Frequency"))
 
         With stDigitalInputSetup
 
@@ -718,9 +718,9 @@ Partial Public Class FormMain
 
         ' Only the field set for the current meter mode is written; the other mode's fields keep
         ' what they held.
-        If 0 = ModeComboBoxMeterMode.Value.AsInteger Then
+        If GlobalSharedEnums.METER_MODE.TACH_SPEED = ModeComboBoxMeterMode.Value.AsInteger Then
 
-            m_bytMeterMode = 0
+            m_bytMeterMode = TACH_MODE
             stDigitalInputSetup.bytInputAType = CByte(ModeComboBoxInputAType.Value.AsInteger)
             stDigitalInputSetup.sngAMinFrequency = EditDoubleAMinFrequency.Value.AsDouble
             stDigitalInputSetup.bytInputBType = CByte(ModeComboBoxInputBType.Value.AsInteger)
@@ -728,7 +728,7 @@ Partial Public Class FormMain
 
         Else
 
-            m_bytMeterMode = 1
+            m_bytMeterMode = COUNTER_MODE
             stDigitalInputSetup.bytCounterAType = CByte(ModeComboBoxInputAType.Value.AsInteger)
             stDigitalInputSetup.sngCounterAPreset = EditDoubleAMinFrequency.Value.AsDouble
             stDigitalInputSetup.bytCounterBType = CByte(ModeComboBoxInputBType.Value.AsInteger)
@@ -753,15 +753,15 @@ Partial Public Class FormMain
     Public Sub PutDigitalInputSetupIntoControlsDelegate()
 
         m_blnIgnoreChanges = True
-        If 0 = m_bytMeterMode Then
+        If TACH_MODE = m_bytMeterMode Then
 
             GetTachModeParameters()
-            ModeComboBoxMeterMode.Value.AsInteger = 0
+            ModeComboBoxMeterMode.Value.AsInteger = TACH_MODE
 
         Else
 
             GetCounterModeParameters()
-            ModeComboBoxMeterMode.Value.AsInteger = 1
+            ModeComboBoxMeterMode.Value.AsInteger = COUNTER_MODE
 
         End If
 

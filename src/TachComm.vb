@@ -360,7 +360,7 @@ Module TachComm
         intByteCtr += 2
         bytMsgBuffer(intByteCtr) = GetAddress()
         intByteCtr += 1
-        bytMsgBuffer(intByteCtr) = 5
+        bytMsgBuffer(intByteCtr) = DISPLAY_STATUS.DATABASE_UPLOAD
         intByteCtr += 1
 
         ' The length byte takes intByteCtr, so the four header bytes plus the payload must stay at
@@ -387,7 +387,7 @@ Module TachComm
         intByteCtr += 2
         bytMsgBuffer(intByteCtr) = GetAddress()
         intByteCtr += 1
-        bytMsgBuffer(intByteCtr) = 15
+        bytMsgBuffer(intByteCtr) = DISPLAY_STATUS.VERIFY_MODE_INFO
         intByteCtr += 1
 
         For intDBByteCtr = 0 To bytSize - 1
@@ -407,14 +407,14 @@ Module TachComm
 
         bytMsgBuffer(intByteCtr) = START_OF_MSG
         intByteCtr += 2
-        ' Same addresses as GetAddress: 1 for USB and 3 for serial.
+        ' Same addresses as GetAddress.
         If ComPort = 0 Then
-            bytMsgBuffer(intByteCtr) = 1
+            bytMsgBuffer(intByteCtr) = DISPLAY_ADDRESS_USB
         Else
-            bytMsgBuffer(intByteCtr) = 3
+            bytMsgBuffer(intByteCtr) = DISPLAY_ADDRESS_SERIAL
         End If
         intByteCtr += 1
-        bytMsgBuffer(intByteCtr) = 18
+        bytMsgBuffer(intByteCtr) = DISPLAY_STATUS.DIAGNOSTICS_MODE_INFO
         intByteCtr += 1
         bytMsgBuffer(intByteCtr) = bytOutputStates
         intByteCtr += 1
@@ -435,7 +435,7 @@ Module TachComm
         intByteCtr += 2
         bytMsgBuffer(intByteCtr) = GetAddress()
         intByteCtr += 1
-        bytMsgBuffer(intByteCtr) = 19
+        bytMsgBuffer(intByteCtr) = DISPLAY_STATUS.MANUAL_ANALOG_OUTPUT_COUNTS
         intByteCtr += 1
         ' The length byte is taken from intByteCtr after this call, so intByteCtr must end at the
         ' checksum position.
@@ -458,7 +458,7 @@ Module TachComm
         intByteCtr += 2
         bytMsgBuffer(intByteCtr) = GetAddress()
         intByteCtr += 1
-        bytMsgBuffer(intByteCtr) = 20
+        bytMsgBuffer(intByteCtr) = DISPLAY_STATUS.MANUAL_ANALOG_OUTPUT_CURRENT
         intByteCtr += 1
         BinConv.FloatToBytes(sngOutputCurrent, bytMsgBuffer, intByteCtr)
 
@@ -479,7 +479,7 @@ Module TachComm
         intByteCtr += 2
         bytMsgBuffer(intByteCtr) = GetAddress()
         intByteCtr += 1
-        bytMsgBuffer(intByteCtr) = 21
+        bytMsgBuffer(intByteCtr) = DISPLAY_STATUS.ANALOG_OUTPUT_CAL_UPLOAD
         intByteCtr += 1
 
         For intDBByteCtr = 0 To bytSize - 1
@@ -504,43 +504,42 @@ Module TachComm
         'send the unit a message updating it on current status of the array
         If m_blnAlarmReset Then
             m_blnAlarmReset = False
-            ' The status codes sent here equal the positions of the matching DISPLAY_STATUS
-            ' members, for example 8 is ALARM_RESET and 21 is ANALOG_OUTPUT_CAL_UPLOAD. Reordering
-            ' that enum would put it out of step with these numbers.
-            SendStatusMsg(m_bytXmitBuffer, 8)
+            ' The code sent is the position of the DISPLAY_STATUS member, so reordering that enum
+            ' changes what the unit receives.
+            SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.ALARM_RESET)
         ElseIf m_blnAlarmResetA Then
             m_blnAlarmResetA = False
-            SendStatusMsg(m_bytXmitBuffer, 9)
+            SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.ALARM_RESET_INPUT_A)
         ElseIf m_blnAlarmResetB Then
             m_blnAlarmResetB = False
-            SendStatusMsg(m_bytXmitBuffer, 10)
+            SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.ALARM_RESET_INPUT_B)
         ElseIf m_blnAlarmHoldOffChanged Then
             m_blnAlarmHoldOffChanged = False
             If m_blnAlarmHoldOffSetting Then
-                SendStatusMsg(m_bytXmitBuffer, 11)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.ALARM_HOLDOFF_ON)
             Else
-                SendStatusMsg(m_bytXmitBuffer, 12)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.ALARM_HOLDOFF_OFF)
             End If
         ElseIf m_blnVerifyModeChanged Then
             m_blnVerifyModeChanged = False
             If FormMain.m_frmMain.SwitchPanelVerifyMode.Value.AsInteger = 1 Then
-                SendStatusMsg(m_bytXmitBuffer, 13)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.VERIFY_MODE_ON)
             Else
-                SendStatusMsg(m_bytXmitBuffer, 14)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.VERIFY_MODE_OFF)
             End If
         ElseIf m_blnDiagnosticsModeChanged Then
             m_blnDiagnosticsModeChanged = False
             If FormMain.m_frmMain.SwitchPanelDiagnosticsMode.Value.AsInteger = 1 Then
-                SendStatusMsg(m_bytXmitBuffer, 16)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.DIAGNOSTICS_MODE_ON)
             Else
-                SendStatusMsg(m_bytXmitBuffer, 17)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.DIAGNOSTICS_MODE_OFF)
             End If
         Else
             Select Case m_enmDisplayStatus
                 Case DISPLAY_STATUS.IDLE
-                    SendStatusMsg(m_bytXmitBuffer, 2)
+                    SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.IDLE)
                 Case DISPLAY_STATUS.UNLOCK_REQUEST
-                    SendStatusMsg(m_bytXmitBuffer, 3)
+                    SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.UNLOCK_REQUEST)
                 Case DISPLAY_STATUS.UNLOCKED
                     ' Verify mode takes precedence over diagnostics mode when both switches are
                     ' on.
@@ -550,7 +549,7 @@ Module TachComm
                     ElseIf FormMain.m_frmMain.SwitchPanelDiagnosticsMode.Value.AsInteger = 1 Then
                         SendDiagnosticsModeInfo(m_bytXmitBuffer, GetDiagnosticsModeInfo())
                     Else
-                        SendStatusMsg(m_bytXmitBuffer, 4)
+                        SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.UNLOCKED)
                     End If
                 ' The state is left set after sending, so the database goes out again on each call
                 ' until the unit answers DATABASE_UPLOAD_RECEIVED or the state otherwise changes.
@@ -558,9 +557,9 @@ Module TachComm
                     SendDatabaseToTach(m_bytXmitBuffer, bytBinaryDatabase, bytBinaryDatabaseSize)
                     Console.WriteLine("Sending Database")
                 Case DISPLAY_STATUS.DATABASE_RELOAD
-                    SendStatusMsg(m_bytXmitBuffer, 6)
+                    SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.DATABASE_RELOAD)
                 Case DISPLAY_STATUS.UNLOCK_CANCEL
-                    SendStatusMsg(m_bytXmitBuffer, 7)
+                    SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.UNLOCK_CANCEL)
                 ' The manual counts and current are likewise repeated on every call for as long as
                 ' their state holds.
                 Case DISPLAY_STATUS.MANUAL_ANALOG_OUTPUT_COUNTS
@@ -646,7 +645,7 @@ Module TachComm
             If Not ValidMsg(bytMsg) Then
                 ' A frame for this address with a bad checksum is answered with status 1
                 ' (MSG_ERROR). Frames for other addresses get no reply.
-                SendStatusMsg(m_bytXmitBuffer, 1)
+                SendStatusMsg(m_bytXmitBuffer, DISPLAY_STATUS.MSG_ERROR)
             Else
                 Select Case bytMsg(2)
                     Case CMD_CODES.DISPLAY_QUERY
