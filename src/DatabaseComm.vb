@@ -393,12 +393,9 @@ Module DatabaseComm
     '***********************************************************************************************************
     Public Sub CreateBinaryVerifyModeInfo()
 
-        Dim stAscii As System.Text.Encoding
         Dim bCnvtr As New BinaryConvertor
         Dim intCnt As Integer
         Dim intI As Integer
-
-        stAscii = System.Text.Encoding.ASCII
 
         ' With 4-byte floats this block is 8 bytes, the same two values that end the setup
         ' database.
@@ -482,12 +479,9 @@ Module DatabaseComm
     '***********************************************************************************************************
     Public Sub CreateBinaryAnalogOutputCalInfo()
 
-        Dim stAscii As System.Text.Encoding
         Dim bCnvtr As New BinaryConvertor
         Dim intCnt As Integer
         Dim intI As Integer
-
-        stAscii = System.Text.Encoding.ASCII
 
         ' Five floats follow in a fixed order. With 4-byte floats the block is 20 bytes.
         intCnt = 0

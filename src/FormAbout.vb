@@ -5,7 +5,7 @@ Public Class FormAbout
 			'Set the form text and the application icon
 			Me.Text = "About " & Me.Owner.Text
 			Me.Icon = Me.Owner.Icon
-			Me.pbIcon.Image = CType(Me.Owner.Icon.ToBitmap, Image)
+			Me.pbIcon.Image = Me.Owner.Icon.ToBitmap
 
 			Dim objAssemblyInfo As New AssemblyInfo
 

@@ -336,10 +336,7 @@ Partial Public Class FormMain
     ''' Mode and hold-off suffixes are appended in a fixed order after the status.
     ''' </summary>
     Public Sub DisplayCurrentStatusDelegate()
-        Dim strStatus As String
-
-        strStatus = "Status: "
-        StatusBar1.Panels(0).Text = strStatus
+        StatusBar1.Panels(0).Text = "Status: "
         Select Case TachComm.m_enmDisplayStatus
             Case TachComm.DISPLAY_STATUS.OFFLINE
                 Me.StatusBar1.Panels(0).Text += "Offline"

@@ -590,11 +590,11 @@ Module TachComm
     Public Function EquationInvalid(ByVal bytEquation As Byte, ByVal intStatusBits As Int16) As Boolean
         Select Case bytEquation
             Case 0, 1
-                Return IIf((intStatusBits And (INPUTA_OPEN_STATUS Or INPUTA_OVERFLOW_STATUS)) <> 0, True, False)
+                Return (intStatusBits And (INPUTA_OPEN_STATUS Or INPUTA_OVERFLOW_STATUS)) <> 0
             Case 2, 3
-                Return IIf((intStatusBits And (INPUTB_OPEN_STATUS Or INPUTB_OVERFLOW_STATUS)) <> 0, True, False)
+                Return (intStatusBits And (INPUTB_OPEN_STATUS Or INPUTB_OVERFLOW_STATUS)) <> 0
             Case 4, 5, 6, 7, 8, 9, 10, 11, 12
-                Return IIf((intStatusBits And (INPUTA_OPEN_STATUS Or INPUTA_OVERFLOW_STATUS Or INPUTB_OPEN_STATUS Or INPUTB_OVERFLOW_STATUS)) <> 0, True, False)
+                Return (intStatusBits And (INPUTA_OPEN_STATUS Or INPUTA_OVERFLOW_STATUS Or INPUTB_OPEN_STATUS Or INPUTB_OVERFLOW_STATUS)) <> 0
             Case Else
                 Return True
         End Select
