@@ -89,7 +89,6 @@ Partial Public Class FormMain
 #End Region
 
 #Region "Form Controls"
-#Region "MenuProgramDatabaseSave_Click handler"
     Private Sub MenuProgramDatabaseSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuProgramDatabaseSave.Click
         Dim strDatabaseFiles As String
         ' The save dialog opens in the folder of the last saved database.
@@ -112,8 +111,6 @@ Partial Public Class FormMain
         End If
 
     End Sub
-#End Region
-#Region "btnBrowse_Click handler"
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
 
         ' The folder browser starts at the current log folder.
@@ -128,7 +125,6 @@ Partial Public Class FormMain
             WriteCfg(CFG_FILENAME)
         End If
     End Sub
-#End Region
 #Region "Validations"
     Private Sub EditDoubleANormalization_ValueBeforeChange(ByVal sender As Object, ByVal e As Iocomp.Classes.ValueDoubleEventArgs) Handles EditDoubleANormalization.ValueBeforeChange
         If Not m_blnIgnoreChanges Then

@@ -1,4 +1,4 @@
-''' <summary>One test a job of ../shared/jobs.md, through the running program and the unit stand-in.</summary>
+''' <summary>One test a job of the program, in the order of its numbered name, through the running program and the unit stand-in.</summary>
 <Collection("Program")>
 Public Class JobTests
     Private ReadOnly P As ProgramHarness
