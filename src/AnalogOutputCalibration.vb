@@ -97,31 +97,31 @@ Module AnalogOutputCalibration
         Select Case m_enmCalState
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.IDLE
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MAX, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MAX, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Measuring uncalibrated positive maximum - enter value from meter and press TAB key")
                 intAnalogOutputCounts = POS_MAX_COUNTS
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_POS_MAX
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_POS_MAX
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MAX, FALSE)
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MIN, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MAX, False)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MIN, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Measuring uncalibrated positive minimum - enter value from meter and press TAB key")
                 intAnalogOutputCounts = POS_MIN_COUNTS
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_POS_MIN
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_POS_MIN
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MIN, FALSE)
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MIN, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_POS_MIN, False)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MIN, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Measuring uncalibrated negative minimum - enter value from meter and press TAB key")
                 intAnalogOutputCounts = NEG_MIN_COUNTS
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_NEG_MIN
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_NEG_MIN
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MIN, FALSE)
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MAX, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MIN, False)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.UNCALIBRATED_NEG_MAX, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Measuring uncalibrated negative maximum - enter value from meter and press TAB key")
                 intAnalogOutputCounts = NEG_MAX_COUNTS
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_UNCALIBRATED_NEG_MAX
@@ -147,7 +147,7 @@ Module AnalogOutputCalibration
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_POS_MAX
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX, FALSE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX, False)
                 ' Math.Abs lets the user enter the reading with either sign. The negative cases
                 ' below use -Math.Abs so that a typed sign cannot flip the comparison.
                 If (WithinTolerance(Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedPosMax.Value.AsDouble), POS_MAX_CURRENT)) Then
@@ -156,28 +156,28 @@ Module AnalogOutputCalibration
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MAX, "Fail")
                 End If
 
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Verifying calibrated positive minimum - enter value from meter and press TAB key")
                 sngAnalogOutputCurrent = POS_MIN_CURRENT
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_POS_MIN
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_POS_MIN
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, FALSE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, False)
                 If (WithinTolerance(Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedPosMin.Value.AsDouble), POS_MIN_CURRENT)) Then
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, "Pass")
                 Else
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_POS_MIN, "Fail")
                 End If
 
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Verifying calibrated negative minimum - enter value from meter and press TAB key")
                 sngAnalogOutputCurrent = NEG_MIN_CURRENT
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_NEG_MIN
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_NEG_MIN
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, FALSE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, False)
                 ' NEG_MIN_CURRENT is negative, so the reading is made negative before it is
                 ' compared.
                 If (WithinTolerance(-Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedNegMin.Value.AsDouble), NEG_MIN_CURRENT)) Then
@@ -186,14 +186,14 @@ Module AnalogOutputCalibration
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MIN, "Fail")
                 End If
 
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, TRUE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, True)
                 FormMain.m_frmMain.UpdateStatusBar2("Verifying calibrated negative maximum - enter value from meter and press TAB key")
                 sngAnalogOutputCurrent = NEG_MAX_CURRENT
                 m_enmCalState = ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_NEG_MAX
                 Beep()
 
             Case ANALOG_OUTPUT_CALIBRATION_STATES.READING_CALIBRATED_NEG_MAX
-                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, FALSE)
+                FormMain.m_frmMain.EnableAnalogOutputCalCtl(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, False)
                 If (WithinTolerance(-Math.Abs(FormMain.m_frmMain.EditDoubleCalibratedNegMax.Value.AsDouble), NEG_MAX_CURRENT)) Then
                     FormMain.m_frmMain.SetAnalogOutputCalResult(FormMain.ANALOG_OUTPUT_CAL_TYPE.CALIBRATED_NEG_MAX, "Pass")
                 Else
@@ -203,7 +203,7 @@ Module AnalogOutputCalibration
                 FormMain.m_frmMain.UpdateStatusBar2("Calibration Complete")
                 ' False keeps the entered readings and Pass/Fail results on screen after
                 ' completion.
-                StopAnalogOutputCalibration(FALSE)
+                StopAnalogOutputCalibration(False)
                 Beep()
 
         End Select

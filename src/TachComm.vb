@@ -272,7 +272,7 @@ Module TachComm
         m_inthRcvEvent = CreateEvent(SecurityAttr, 0, 0, String.Empty)
         If m_inthRcvEvent = 0 Then
             MsgBox("Create receive event failed")
-            StartUSBReceiveProcess = FALSE
+            StartUSBReceiveProcess = False
             Exit Function
         End If
         FT_Status = FT_SetEventNotification(FT_Handle, FT_EVENT_RXCHAR, m_inthRcvEvent)
@@ -280,7 +280,7 @@ Module TachComm
             MsgBox("Set Event Notification failed")
             CloseHandle(m_inthRcvEvent)
             m_inthRcvEvent = 0
-            StartUSBReceiveProcess = FALSE
+            StartUSBReceiveProcess = False
             Exit Function
         End If
 
@@ -288,7 +288,7 @@ Module TachComm
         m_RcvThread.Priority = ThreadPriority.Highest
         m_RcvThread.Start()
 
-        Return TRUE
+        Return True
 
     End Function
     Public Sub EndUSBReceiveProcess()
@@ -615,7 +615,7 @@ Module TachComm
         dblInputB = BinConv.BytesToFloat(bytMsg, intByteCtr)
         dblEquation = BinConv.BytesToFloat(bytMsg, intByteCtr)
         intStatusBits = BinConv.BytesToInt(bytMsg, intByteCtr)
-        blnTachStatusReady = TRUE
+        blnTachStatusReady = True
     End Sub
     Public Sub ProcessDatabaseDownload(ByRef bytDatabase() As Byte, ByVal intStartingIndex As Integer)
         ParseBinaryDatabase(bytDatabase, intStartingIndex)
@@ -662,18 +662,18 @@ Module TachComm
                         ProcessDatabaseDownload(bytMsg, 3)
                         ' Cleared only after the controls have been refilled from the downloaded
                         ' values.
-                        FormMain.m_frmMain.m_blnSetpointChanged = FALSE
+                        FormMain.m_frmMain.m_blnSetpointChanged = False
                         Console.WriteLine("Received Database")
                     Case CMD_CODES.UNLOCK_REQUEST_DENIED
                         m_enmDisplayStatus = DISPLAY_STATUS.IDLE
                         SendCurrentStatus()
-                        FormMain.m_frmMain.EnableControls(FALSE)
+                        FormMain.m_frmMain.EnableControls(False)
                         FormMain.m_frmMain.UpdateStatusBar1("System is being accessed from another terminal. Changes cannot be made from this terminal at this time.", 3)
                         Console.WriteLine("Received Unlock Denied")
                     Case CMD_CODES.UNLOCK_REQUEST_GRANTED
                         m_enmDisplayStatus = DISPLAY_STATUS.UNLOCKED
                         SendCurrentStatus()
-                        FormMain.m_frmMain.EnableControls(TRUE)
+                        FormMain.m_frmMain.EnableControls(True)
                         Console.WriteLine("Received Unlock Granted")
                     Case CMD_CODES.DATABASE_UPLOAD_RECEIVED
                         m_enmDisplayStatus = DISPLAY_STATUS.IDLE
@@ -747,7 +747,7 @@ Module TachComm
     Public Function SendMsgSerial(ByRef bytMsg() As Byte, ByVal intMsgLength As Integer) As Boolean
         Call CommPort.Write(bytMsg, intMsgLength)
 
-        Return TRUE
+        Return True
     End Function
     Public Function SendMsg(ByRef bytMsg() As Byte, ByVal intMsgLength As Integer) As Boolean
 
@@ -761,7 +761,7 @@ Module TachComm
     Public Sub GoOffline()
         ' While OFFLINE, SendCurrentStatus answers nothing until a tach status or display query
         ' moves the state back to IDLE.
-        FormMain.m_frmMain.LedComm.Value.AsBoolean = FALSE
+        FormMain.m_frmMain.LedComm.Value.AsBoolean = False
         m_enmRcvState = RECEIVE_STATE.WAITING_FOR_MSG_START
         m_enmDisplayStatus = DISPLAY_STATUS.OFFLINE
     End Sub
@@ -771,7 +771,7 @@ Module TachComm
             ' Returning to WAITING_FOR_MSG_START discards whatever partial frame was collected,
             ' and the next start byte begins a new one.
             If bRcvMsgTimeout Then
-                bRcvMsgTimeout = FALSE
+                bRcvMsgTimeout = False
                 m_enmRcvState = RECEIVE_STATE.WAITING_FOR_MSG_START
             End If
         End If
