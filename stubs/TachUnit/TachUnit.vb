@@ -1,6 +1,6 @@
-' Stands in for the tachometer unit, which can't be had here. It plays the unit's side of the link
-' (as TachComm speaks it) on two ports at once: the USB link as display
-' address 1 and the serial link as address 3. It is the master: a TACH_STATUS frame every 200 ms,
+' Stands in for the tachometer unit, which can't be had here. It plays the unit's side of the link,
+' as TachComm speaks it, on two ports at once: the USB link as display address 1 and the serial link
+' as address 3. It is the master: a TACH_STATUS frame every 200 ms,
 ' its database when a link starts answering and on a reload request, and the answer to each request.
 ' It starts from a database file and keeps uploads in a state file, so that a reload returns them.
 ' Input A, input B, the equation value and the status bits come from its command line
